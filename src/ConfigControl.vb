@@ -17,7 +17,7 @@ Public Class ConfigControl
     Private m_Config As New dbPacket
 
     Private gLocPath As String
-    Dim gLocConn As New OleDbConnection
+    Dim gLocConn As OleDbConnection
 
     Dim m_Equipment As IEquipment = Nothing
     Dim bIgnoreChange As Boolean = False

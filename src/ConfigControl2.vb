@@ -29,7 +29,7 @@ Public Class ConfigControl2
     Dim m_Config As New dbPacket
 
     Dim gLocPath As String
-    Dim gLocConn As New OleDb.OleDbConnection
+    Dim gLocConn As OleDb.OleDbConnection
 
     Dim m_CountryId As Integer = 0
     Dim m_IntAccess As String = ""
@@ -208,7 +208,7 @@ Proceed:
         ' ParentForm.cmbmode is late-bound. If the parent form has no such member, the error is
         ' ignored and mode stays Nothing.
         On Error Resume Next
-        Dim mode As ComboBox = Me.ParentForm.cmbmode
+        Dim mode As ComboBox = CObj(Me.ParentForm).cmbmode
 
 
         On Error GoTo ErrorHandler
@@ -838,7 +838,7 @@ Proceed:
 
         sLicMode = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Classes\Evtavan", "Mode", "")
         On Error Resume Next
-        Dim mode As ComboBox = Me.ParentForm.cmbmode
+        Dim mode As ComboBox = CObj(Me.ParentForm).cmbmode
 
         On Error GoTo ErrorHandler
         If mode IsNot Nothing Then
@@ -930,7 +930,7 @@ ErrorHandler:
         Resume Next
 
 Proceed:
-        Me.ParentForm.ShowAudio(chkSoftphone.Checked)
+        CObj(Me.ParentForm).ShowAudio(chkSoftphone.Checked)
     End Sub
 
     Private Sub linkForgotten_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles linkForgotten.LinkClicked
