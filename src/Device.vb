@@ -85,12 +85,15 @@ Public Class Device
         RaiseDeviceEvent(p)
     End Sub
 
-    ''' <summary>"Configuration", "Branding", the account's "Services" and "Outgoings", or what was set.</summary>
+    ''' <summary>
+    ''' "Configuration", "Branding", the account's "Services" and "Outgoings" (Nothing without
+    ''' equipment), or what was set.
+    ''' </summary>
     Public Function GetProperty(ByVal sName As String) As Object
         Select Case UCase(sName)
             Case "CONFIGURATION" : Return m_Config
             Case "BRANDING" : Return m_Branding
-            Case "SERVICES", "OUTGOINGS" : Return m_Equipment.GetData(sName, "").Packet
+            Case "SERVICES", "OUTGOINGS" : Return m_Equipment?.GetData(sName, "").Packet
         End Select
         Dim o As Object = Nothing
         m_Properties.TryGetValue(sName, o)

@@ -2,8 +2,8 @@
 ''' What the plug-in's forms and controls share: the host's translation and directory user, and QT.
 ''' </summary>
 Public Module welvaViaGlobal
-    ''' <summary>The host's translation, Nothing unless the host sets it.</summary>
-    Public m_Translate As UCClient.Translation = Nothing
+    ''' <summary>The translation, which holds no texts unless the host fills it.</summary>
+    Public m_Translate As New UCClient.Translation
     ''' <summary>The directory user's settings, an empty packet unless the host fills it.</summary>
     Public gAdUser As New UCClient.dbPacket
 

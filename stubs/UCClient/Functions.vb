@@ -36,9 +36,16 @@ Namespace Base
             cmb.SelectedIndex = i
         End Sub
 
-        ''' <summary>Loads the assembly at sPath and creates its class sClass; Nothing when either is missing.</summary>
+        ''' <summary>
+        ''' Loads the assembly at sPath, its name matched without regard to case as on the host's
+        ''' Windows, and creates its class sClass; Nothing when either is missing.
+        ''' </summary>
         Public Function CreateNetObjectFrom(sPath As String, sClass As String) As Object
-            If Not IO.File.Exists(sPath) Then Return Nothing
+            sPath = sPath.Replace("\"c, IO.Path.DirectorySeparatorChar)
+            Dim sDir As String = IO.Path.GetDirectoryName(sPath)
+            If Not IO.Directory.Exists(sDir) Then Return Nothing
+            sPath = Array.Find(IO.Directory.GetFiles(sDir), Function(s) String.Equals(s, sPath, StringComparison.OrdinalIgnoreCase))
+            If sPath Is Nothing Then Return Nothing
             Return Reflection.Assembly.LoadFrom(sPath).CreateInstance(sClass, True)
         End Function
     End Module

@@ -175,7 +175,7 @@ Public Class dbPacket
     ''' <summary>The same element, as values.</summary>
     Public ReadOnly Property XmlElement As dbValues
         Get
-            Return New dbValues(m_Element)
+            Return New dbPacket(m_Element)
         End Get
     End Property
 
