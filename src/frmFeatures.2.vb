@@ -12,7 +12,7 @@ Partial Friend Class frmFeatures
     ''' execution resumes at the next statement, so one failing step does not stop the rest of the
     ''' save.
     ''' </summary>
-    Private Sub OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK.Click
         On Error GoTo ErrHandler
 
         Dim sError As String

@@ -1,7 +1,7 @@
 Partial Friend Class frmFeatures
     Inherits System.Windows.Forms.Form
 
-    Private Sub Cancel_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Cancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Cancel.Click
         On Error GoTo Err_Renamed
         '=========================================================================
         'called when: .cancel.click

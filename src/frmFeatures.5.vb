@@ -170,7 +170,7 @@ sE:
         Resume Next
     End Function
 
-    Private Sub Page1_Changed(sender As System.Object, e As System.EventArgs) Handles txtForwardNoAnsRings.TextChanged
+    Private Sub Page1_Changed(sender As System.Object, e As System.EventArgs) Handles txtForwardNoAnsRings.TextChanged, chkForwardAll.CheckedChanged, txtForwardAll.TextChanged, chkForwardBusy.CheckedChanged, txtForwardBusy.TextChanged, chkForwardNoAns.CheckedChanged, txtForwardNoAns.TextChanged, chkForwardUnavail.CheckedChanged, txtForwardUnavail.TextChanged
         On Error GoTo sE
 
         ' A Tag of "x" marks the page as having unsaved changes.
@@ -196,7 +196,7 @@ sE:
         DealError(Err.Description & "  @  " & "frmFeatures.Page2a_Changed")
         Resume Next
     End Sub
-    Private Sub Page3_Changed(sender As System.Object, e As System.EventArgs)
+    Private Sub Page3_Changed(sender As System.Object, e As System.EventArgs) Handles chkRemote.CheckedChanged, txtRemote.TextChanged
         On Error GoTo sE
 
         TabPage3.Tag = "x"
@@ -206,7 +206,7 @@ sE:
         DealError(Err.Description & "  @  " & "frmFeatures.Page3_Changed")
         Resume Next
     End Sub
-    Private Sub Page4_Changed(sender As System.Object, e As System.EventArgs)
+    Private Sub Page4_Changed(sender As System.Object, e As System.EventArgs) Handles chkDnd.CheckedChanged, chkHideTel.CheckedChanged
         On Error GoTo sE
 
         TabPage4.Tag = "x"
@@ -216,7 +216,7 @@ sE:
         DealError(Err.Description & "  @  " & "frmFeatures.Page4_Changed")
         Resume Next
     End Sub
-    Private Sub Page5_Changed(sender As System.Object, e As System.EventArgs)
+    Private Sub Page5_Changed(sender As System.Object, e As System.EventArgs) Handles radInBusy1.CheckedChanged, radInBusy2.CheckedChanged, radInNoans1.CheckedChanged, radInNoans2.CheckedChanged, txtInAlso.TextChanged, txtInBusyForward.TextChanged, txtInNoansForward.TextChanged
         On Error GoTo sE
 
         TabPage5.Tag = "x"
@@ -267,7 +267,7 @@ sE:
         Resume Next
     End Sub
     '===========================================================================================
-    Private Sub grdAnywhere_CellBeginEdit(sender As System.Object, e As System.Windows.Forms.DataGridViewCellCancelEventArgs)
+    Private Sub grdAnywhere_CellBeginEdit(sender As System.Object, e As System.Windows.Forms.DataGridViewCellCancelEventArgs) Handles grdAnywhere.CellBeginEdit
         On Error GoTo sE
         TabPage2.Tag = "x"
         Exit Sub
@@ -276,7 +276,7 @@ sE:
         Resume Next
     End Sub
 
-    Private Sub grdAnywhere_UserDeletingRow(sender As System.Object, e As System.Windows.Forms.DataGridViewRowCancelEventArgs)
+    Private Sub grdAnywhere_UserDeletingRow(sender As System.Object, e As System.Windows.Forms.DataGridViewRowCancelEventArgs) Handles grdAnywhere.UserDeletingRow
         On Error GoTo sE
         ' Rows without a Tag were never loaded from the server, so there is nothing to delete
         ' remotely.
@@ -304,7 +304,7 @@ sE:
         Resume Next
     End Sub
 
-    Private Sub Page2_Changed(sender As System.Object, e As System.EventArgs)
+    Private Sub Page2_Changed(sender As System.Object, e As System.EventArgs) Handles chkAnywhereAll.CheckedChanged
         On Error GoTo sE
         TabPage2.Tag = "x"
         Exit Sub
