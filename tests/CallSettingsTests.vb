@@ -87,4 +87,34 @@ Public Class CallSettingsTests
         Assert.Equal({"OUTGOINGASCHANGE", "LocationCheck", "NewPassword"}, lEvents)
         Assert.Equal("Secret2", oDevice.m_Config.Value("Password"))
     End Sub
+
+    <Fact>
+    Public Sub PasswordErrorsComeBackAsOneDeviceErrorAndUnassignedServicesShowNoTab()
+        Dim sUrl As String = Nothing
+        Dim oServer As XsiServer.Server = StartServer(sUrl, "RemoteOffice", "PersonalAssistant")
+        Dim oDevice As New Device(Config(sUrl, EquipmentData()), Branding())
+        Dim lEvents As New List(Of String)
+        AddHandler oDevice.DeviceEvent, Sub(p) lEvents.Add(p.Value("Event") & ": " & p.Value("Description"))
+        Dim bTabsShown As Boolean = True
+
+        For Each sPasswords As String In {"wrong Secret2 Secret2", "Secret1 Secret2 Secret3"}
+            Drive(Sub() oDevice.Feature("CallSettings", ""),
+                  Function(f As Form)
+                      Dim x As frmFeatures = TryCast(f, frmFeatures)
+                      If x Is Nothing OrElse Not Loaded(x) Then Return False
+                      bTabsShown = x.Tabs.TabPages.Contains(x.TabPage3) Or x.Tabs.TabPages.Contains(x.TabPage9)
+                      x.txtOldPassword.Text = sPasswords.Split(" "c)(0)
+                      x.txtNewPassword.Text = sPasswords.Split(" "c)(1)
+                      x.txtNewPassword2.Text = sPasswords.Split(" "c)(2)
+                      x.OK.PerformClick()
+                      Return True
+                  End Function)
+        Next
+
+        Dim s As dbPacket = UCDatabase.StringToPacket(oServer.UserXml(User))
+        oServer.Stop()
+        Assert.False(bTabsShown)
+        Assert.Equal({"Error: Invalid old password", "Error: Invalid password"}, lEvents)
+        Assert.Equal("Secret1", s.Value("Password"))
+    End Sub
 End Class

@@ -11,6 +11,7 @@ Module Ui
         Dim t As New Threading.Thread(
             Sub()
                 Dim dStart As Date = Now
+                Dim lBusy As New HashSet(Of Form)
                 Dim tm As New Timer With {.Interval = 100}
                 AddHandler tm.Tick,
                     Sub()
@@ -18,8 +19,15 @@ Module Ui
                             If (Now - dStart).TotalSeconds > 40 Then
                                 oFailure = New TimeoutException(f.Text & " stayed open")
                                 f.Close()
-                            ElseIf fStep IsNot Nothing AndAlso fStep(f) Then
-                                fStep = Nothing
+                            ElseIf fStep IsNot Nothing AndAlso lBusy.Add(f) Then
+                                ' Posted, so that a message box that the step opens still gets ticks.
+                                f.BeginInvoke(Sub()
+                                                  Try
+                                                      If fStep IsNot Nothing AndAlso fStep(f) Then fStep = Nothing
+                                                  Finally
+                                                      lBusy.Remove(f)
+                                                  End Try
+                                              End Sub)
                             End If
                         Next
                     End Sub

@@ -25,6 +25,8 @@ Public Class dbValues
             Return x.InnerText
         End Get
         Set(oValue As Object)
+            ' A path that names nothing ("" or "\") holds no value.
+            If sPath.Replace("\", "") = "" Then Exit Property
             Find(sPath, True).InnerText = CStr(oValue)
         End Set
     End Property
