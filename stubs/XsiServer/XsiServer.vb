@@ -11,6 +11,8 @@ Public Class Server
     Private Const NilNs As String = "http://www.w3.org/2001/XMLSchema-instance"
     Private ReadOnly m_Users As XmlDocument
     Private ReadOnly m_Listener As New HttpListener
+    Private m_Thread As Threading.Thread
+    Private m_Stopping As Boolean = False
 
     ''' <summary>The users of the seed file: Users\User with Id, Password and Services.</summary>
     Public Sub New(iPort As Integer, sSeedFile As String)
@@ -21,19 +23,23 @@ Public Class Server
 
     Public Sub Start()
         m_Listener.Start()
-        Threading.ThreadPool.QueueUserWorkItem(
+        m_Thread = New Threading.Thread(
             Sub()
-                While m_Listener.IsListening
-                    Try
-                        Handle(m_Listener.GetContext())
-                    Catch ex As HttpListenerException
-                    Catch ex As ObjectDisposedException
-                    End Try
+                While Not m_Stopping
+                    Handle(m_Listener.GetContext())
                 End While
-            End Sub)
+            End Sub) With {.IsBackground = True}
+        m_Thread.Start()
     End Sub
 
+    ''' <summary>Ends the serving with a last request of its own, since a closed listener may stay waiting.</summary>
     Public Sub [Stop]()
+        m_Stopping = True
+        Try
+            WebRequest.Create(m_Listener.Prefixes.First()).GetResponse().Close()
+        Catch ex As WebException
+        End Try
+        m_Thread.Join()
         m_Listener.Close()
     End Sub
 

@@ -35,9 +35,9 @@ Namespace equBroadsoft3
         End Function
 
         Public Function GetData(sType As String, sId As String) As dbResult Implements IEquipment.GetData
-            If UCase(sType) <> "CONTACT" Then Return New dbResult(True, "", m_Data.SubPacket(sType))
-            Dim p As dbPacket = m_Data.SubPacket(ContactPath(sId))
-            If Not p.Valid Then Return New dbResult(False, "No contact " & sId)
+            ' A copy, as a server sends it.
+            Dim p As dbPacket = UCDatabase.StringToPacket(m_Data.SubPacket(If(UCase(sType) = "CONTACT", ContactPath(sId), sType)).OuterXml)
+            If Not p.Valid And UCase(sType) = "CONTACT" Then Return New dbResult(False, "No contact " & sId)
             Return New dbResult(True, "", p)
         End Function
 
