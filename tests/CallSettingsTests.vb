@@ -89,7 +89,7 @@ Public Class CallSettingsTests
     End Sub
 
     <Fact>
-    Public Sub PasswordErrorsComeBackAsOneDeviceErrorAndUnassignedServicesShowNoTab()
+    Public Sub PasswordErrorsComeBackAsOneDeviceErrorCancelSendsNothingAndUnassignedServicesShowNoTab()
         Dim sUrl As String = Nothing
         Dim oServer As XsiServer.Server = StartServer(sUrl, "RemoteOffice", "PersonalAssistant")
         Dim oDevice As New Device(Config(sUrl, EquipmentData()), Branding())
@@ -97,7 +97,7 @@ Public Class CallSettingsTests
         AddHandler oDevice.DeviceEvent, Sub(p) lEvents.Add(p.Value("Event") & ": " & p.Value("Description"))
         Dim bTabsShown As Boolean = True
 
-        For Each sPasswords As String In {"wrong Secret2 Secret2", "Secret1 Secret2 Secret3"}
+        For Each sPasswords As String In {"wrong Secret2 Secret2 OK", "Secret1 Secret2 Secret3 OK", "Secret1 Secret2 Secret2 Cancel"}
             Drive(Sub() oDevice.Feature("CallSettings", ""),
                   Function(f As Form)
                       Dim x As frmFeatures = TryCast(f, frmFeatures)
@@ -106,7 +106,8 @@ Public Class CallSettingsTests
                       x.txtOldPassword.Text = sPasswords.Split(" "c)(0)
                       x.txtNewPassword.Text = sPasswords.Split(" "c)(1)
                       x.txtNewPassword2.Text = sPasswords.Split(" "c)(2)
-                      x.OK.PerformClick()
+                      x.chkDnd.Checked = True
+                      If sPasswords.EndsWith("OK") Then x.OK.PerformClick() Else x.Cancel.PerformClick()
                       Return True
                   End Function)
         Next
@@ -115,6 +116,6 @@ Public Class CallSettingsTests
         oServer.Stop()
         Assert.False(bTabsShown)
         Assert.Equal({"Error: Invalid old password", "Error: Invalid password"}, lEvents)
-        Assert.Equal("Secret1", s.Value("Password"))
+        Assert.Equal("Secret1 true", s.Value("Password") & " " & s.Value("Services\DoNotDisturb\active"))
     End Sub
 End Class
