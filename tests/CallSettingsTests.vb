@@ -118,4 +118,31 @@ Public Class CallSettingsTests
         Assert.Equal({"Error: Invalid old password", "Error: Invalid password"}, lEvents)
         Assert.Equal("Secret1 true", s.Value("Password") & " " & s.Value("Services\DoNotDisturb\active"))
     End Sub
+
+    <Fact>
+    Public Sub ADescriptionTheServerCannotReadComesBackAsItsSummaryAndTheServerGoesOn()
+        Dim sUrl As String = Nothing
+        Dim oServer As XsiServer.Server = StartServer(sUrl)
+        Dim oDevice As New Device(Config(sUrl, EquipmentData()), Branding())
+        Dim sError As String = ""
+        AddHandler oDevice.DeviceEvent, Sub(p) If p.Value("Event") = "Error" Then sError &= p.Value("Description")
+
+        Drive(Sub() oDevice.Feature("CallSettings", ""),
+              Function(f As Form)
+                  Dim x As frmFeatures = TryCast(f, frmFeatures)
+                  If x Is Nothing OrElse Not Loaded(x) Then Return False
+                  x.grdAnywhere.CurrentCell = x.grdAnywhere.Rows(0).Cells(5)
+                  x.grdAnywhere.BeginEdit(False)
+                  x.grdAnywhere.CancelEdit()
+                  x.grdAnywhere.Rows(0).Cells(5).Value = "R&D"
+                  x.chkDnd.Checked = True
+                  x.OK.PerformClick()
+                  Return True
+              End Function)
+
+        Dim s As dbPacket = UCDatabase.StringToPacket(oServer.UserXml(User))
+        oServer.Stop()
+        Assert.StartsWith("The request body is not well-formed XML", sError)
+        Assert.Equal("true", s.Value("Services\DoNotDisturb\active"))
+    End Sub
 End Class

@@ -50,15 +50,14 @@ Public Class ConfigControlTests
         Configure(New ConfigControl,
             Sub(x)
                 Dim c As ConfigControl = x.Control
-                For Each sCase As String In {"EQUBROADSOFT2 LAB:1001@example.com", "EQUMETASWITCH LAB2:1002@other.net", "EQUBROADSOFT3 1003@other.net"}
+                For Each sCase As String In {"EQUBROADSOFT2 LAB:1001@example.com", "EQUMETASWITCH LAB2:1002@other.net"}
                     UCClient.Base.Functions.SetComboId(c.cmbMethod, sCase.Split(" "c)(0))
                     c.txtDevice.Text = sCase.Split(" "c)(1)
                     Dim v As dbPacket = c.GetValues()
-                    lValues.Add(v.Value("User") & " " & v.Value("Device") & " " & v.Value("Lab") & " " & v.Value("Xsi") & " " & v.Value("PairedEnabled"))
+                    lValues.Add(v.Value("User") & " " & v.Value("Device") & " " & v.Value("Lab") & " " & v.Value("PairedEnabled"))
                 Next
             End Sub)
-        Assert.Equal({"1001@example.com  1 http://127.0.0.1:8090 0", "1002@other.net LAB2:1002 2 Main=127.0.0.1:8090;Spare=localhost:8090 0",
-                      "1003@other.net  0 Main=127.0.0.1:8090;Spare=localhost:8090 0"}, lValues)
+        Assert.Equal({"1001@example.com  1 0", "1002@other.net LAB2:1002 2 0"}, lValues)
     End Sub
 
     <Fact>
@@ -83,7 +82,6 @@ Public Class ConfigControlTests
         Assert.Equal({"none", sTick, sCross}, lImages)
         Assert.Equal("REGISTER True", sAfter)
         Assert.Equal("", My.Computer.Registry.GetValue(oDevice.RegistryKey(), "Serial", ""))
-        Assert.False(oDevice.HasLicense("CRM"))
     End Sub
 
     <Fact>

@@ -67,7 +67,13 @@ Public Class Server
         Dim iStatus As Integer = 200
         Dim sReply As String
         SyncLock m_Users
-            sReply = Reply(oContext.Request, iStatus)
+            Try
+                sReply = Reply(oContext.Request, iStatus)
+            Catch ex As XmlException
+                sReply = ErrorInfo(iStatus, 400, "The request body is not well-formed XML: " & ex.Message)
+            Catch ex As FormatException
+                sReply = ErrorInfo(iStatus, 400, "The Basic credentials are not base64")
+            End Try
         End SyncLock
         Console.WriteLine(oContext.Request.HttpMethod & " " & oContext.Request.Url.AbsolutePath & " -> " & iStatus)
         Dim b As Byte() = Encoding.UTF8.GetBytes("<?xml version=""1.0"" encoding=""UTF-8""?>" & sReply)
@@ -79,6 +85,7 @@ Public Class Server
 
     Private Shared Function ErrorInfo(ByRef iStatus As Integer, iCode As Integer, sSummary As String) As String
         iStatus = iCode
+        sSummary = System.Security.SecurityElement.Escape(sSummary)
         Return "<ErrorInfo xmlns=""" & XsiNs & """><summary>" & sSummary & "</summary><summaryEnglish>" & sSummary & "</summaryEnglish></ErrorInfo>"
     End Function
 
@@ -103,6 +110,7 @@ Public Class Server
         If lPath.Length = 4 AndAlso UCase(lPath(1) & "/" & lPath(2) & "/" & lPath(3)) = "PROFILE/PASSWORD/PORTAL" AndAlso sMethod = "PUT" Then
             Dim xBody As XmlElement = Load(sBody)
             If Child(xBody, "oldPassword")?.InnerText <> Child(xUser, "Password").InnerText Then Return ErrorInfo(iStatus, 400, "Invalid old password")
+            If Child(xBody, "newPassword") Is Nothing Then Return ErrorInfo(iStatus, 400, "newPassword is missing")
             Child(xUser, "Password").InnerText = Child(xBody, "newPassword").InnerText
             Return ""
         End If
@@ -129,9 +137,10 @@ Public Class Server
                 Dim xLocation As XmlElement = xLocations.ChildNodes.OfType(Of XmlElement)().FirstOrDefault(Function(l) Child(l, "phoneNumber")?.InnerText = sNumber)
                 If sMethod = "POST" Then
                     If xLocation IsNot Nothing Then Return ErrorInfo(iStatus, 409, "Location " & sNumber & " exists already")
+                    Dim xSent As XmlElement = Load(sBody)
                     xLocation = xLocations.AppendChild(m_Users.CreateElement("location", XsiNs))
                     xLocation.AppendChild(m_Users.CreateElement("phoneNumber", XsiNs)).InnerText = sNumber
-                    Merge(xLocation, Load(sBody))
+                    Merge(xLocation, xSent)
                     Return ""
                 End If
                 If xLocation Is Nothing Then Return ErrorInfo(iStatus, 404, "Location " & sNumber & " not found")
