@@ -464,6 +464,8 @@ errHandler:
                         sText = "JSON API"
                     Case "EQUCSTAXML"
                         sText = "CSTA-XML"
+                    Case "EQUTAPI"
+                        sText = "TAPI"
 
                     'hosted Method for blue jeans=BTBC
                     Case "DEVBTBC"

@@ -85,6 +85,40 @@ Public Class ConfigControlTests
     End Sub
 
     <Fact>
+    Public Sub TheTapiMethodListsTheEquipmentsLinesConfiguresTheChosenOneAndGivesItBack()
+        Dim oConfig As dbPacket = Config("http://127.0.0.1:1", "")
+        oConfig.Value("Method") = "EQUTAPI"
+        oConfig.Value("Equipment") = "EQUTAPI"
+        oConfig.Value("DeviceName") = "Sales"
+        Dim sShown As String = ""
+        Dim oOut As New StringWriter
+        Dim oConsole As TextWriter = Console.Out
+        Console.SetOut(oOut)
+        Dim d As ConfigDialog
+        Try
+            d = Configure(New ConfigControl,
+                Sub(x)
+                    Dim c As ConfigControl = x.Control
+                    ' The lines come from a worker.
+                    For i As Integer = 1 To 500
+                        If c.tapDevice.Enabled Then Exit For
+                        Application.DoEvents()
+                        Threading.Thread.Sleep(10)
+                    Next
+                    sShown = c.pnlTapi.Visible & " " & String.Join(",", c.tapDevice.Items.Cast(Of Object)()) & "|" & c.tapDevice.Text
+                    c.tapDevice.SelectedIndex = 2
+                    c.tapConfigure.PerformClick()
+                End Sub, oConfig)
+        Finally
+            Console.SetOut(oConsole)
+        End Try
+        Dim v As dbPacket = d.Values
+        Assert.Equal("True 201 - Reception,202 - Sales,203 - Support|202 - Sales", sShown)
+        Assert.Contains("equTapi: configuring line 2: 203 Support", oOut.ToString())
+        Assert.Equal("203 2 Support", v.Value("Device") & " " & v.Value("LineIndex") & " " & v.Value("DeviceName"))
+    End Sub
+
+    <Fact>
     Public Sub ParseJsonFlattensNestedObjectsAndArrays()
         Dim p As New dbPacket
         Call New ConfigControl().ParseJson("{""displayName"":""Ann"",""org"":{""id"":""7"",""name"":""Acme""},""phoneNumbers"":[{""value"":""+311""},{""value"":""+312""}]}", "", p)

@@ -60,7 +60,8 @@ Public Class ConfigDialog
         AcceptButton = bOK
         Control = oControl
         Control.m_Device = oDevice
-        Control.SetValues(oConfig)
+        ' Once the dialog has its window, since the control may post back to it from a worker.
+        AddHandler Load, Sub() Control.SetValues(oConfig)
         AddHandler bOK.Click, Sub() Values = Control.GetValues()
     End Sub
 
