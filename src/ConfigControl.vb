@@ -822,6 +822,7 @@ errHandler:
                 Application.DoEvents()
             End If
         End While
+        rdrtmp.Close()
 
         locCountry.Enabled = True
         locArea.Enabled = True
@@ -845,6 +846,7 @@ errHandler:
         On Error GoTo errHandler
 
         gLocPath = My.Application.Info.DirectoryPath & "\"
+        If gLocConn IsNot Nothing Then gLocConn.Close()
         gLocConn = New OleDbConnection
 
         If Environment.Is64BitProcess Then
@@ -868,6 +870,7 @@ errHandler:
             Location.StdAccess = rdrtmp.Item("StdAccess") & ""
             locCountry.Items.Add(Location)
         End While
+        rdrtmp.Close()
 
         Exit Sub
 errHandler:
@@ -1358,6 +1361,7 @@ errHandler:
                         'array not embedded :{[{}]}
                         ParseJson(sText4, sParent & "\" & sName & CStr(t2), xEvent)
                         sText4 = ""
+                        If sPair = """" Then sSeparator = """"
                         If Microsoft.VisualBasic.Left(sText2, 1) = "," Then sText2 = Mid(sText2, 2)
                         t2 = t2 + 1
                     End If
@@ -1373,8 +1377,9 @@ errHandler:
             Else
                 'value
                 t1 = Math.Min(InStr(sText & ",", ","), InStr(sText & "}", "}"))
+                If Microsoft.VisualBasic.Left(LTrim(sText), 1) = """" Then t1 = InStr(InStr(sText, """") + 1, sText & """", """") + 1
                 sText2 = Trim(Replace(Microsoft.VisualBasic.Left(sText, t1 - 1), """", ""))
-                sText = Mid(sText, InStr(sText & ",", ",") + 1)
+                sText = Mid(sText, InStr(Mid(sText, t1) & ",", ",") + t1)
 
                 If xEvent.HasValue(sParent & "\" & sName & sText3) Then
                     sText3 = IIf(Val(sText3) = 0, "2", Val(sText3) + 1 & "")

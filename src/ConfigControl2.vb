@@ -280,7 +280,7 @@ Proceed:
 
         linkForgotten.Tag = m_Device.m_Branding2.GetText("ForgotPasswordUrl", "")
         linkForgotten.Visible = (Len(linkForgotten.Tag) > 0)
-        linkForgotten.Left = pnlBasic.Right - linkForgotten.Left
+        linkForgotten.Left = pnlBasic.Right - linkForgotten.Width
 
         Dim v As String = m_Config.Value("Equipment", "")
         If Len(v) = 0 Then
@@ -692,6 +692,7 @@ Proceed:
             iLoc = iLoc + 1
             If iLoc Mod 10 = 0 Then Application.DoEvents()
         Loop
+        r.Close()
         locCountry.Enabled = True
         locArea.Enabled = True
         ' The stored area is applied again after every reload. The list is rebuilt asynchronously,
@@ -725,6 +726,7 @@ ErrorHandler:
 Proceed:
         gLocPath = My.Application.Info.DirectoryPath & "\"
 
+        If gLocConn IsNot Nothing Then gLocConn.Close()
         gLocConn = New OleDb.OleDbConnection
         ' Jet 4.0 is only available to 32-bit processes, so 64-bit processes use the ACE provider.
         ' Both open Areas.lib from the application folder.
@@ -769,6 +771,7 @@ Proceed:
                 ' area load.
                 locCountry.Items.Add(loc)
             Loop
+            r.Close()
         End If
         ' Precedence is the stored LocationCountryId first. Next comes Id 221 when the branding
         ' code is "1". Last is the first branding code, matched by text.
@@ -793,7 +796,8 @@ ErrorHandler:
 
 Proceed:
         ' This handles both boxes. Any text that differs from the stored credentials resets
-        ' PasswordFail to "0".
+        ' PasswordFail to "0", unless SetValues is filling them.
+        If bIgnoreChange Then Exit Sub
         If txtPassword.Text = DecodeText(Trim(m_Config.Value("Password"))) And txtDevice.Text = m_Config.Value("User") Then
         Else
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\UC", "PasswordFail", "0")
@@ -874,7 +878,7 @@ ErrorHandler:
 Proceed:
         Select Case cmbMethod.SelectedItem.id
             Case Is = "EQUBROADSOFT", "EQUBROADSOFT2", "EQUBROADSOFT2T", "EQUBROADSOFT3", "EQUGENBAND", "EQUNUVIA", "EQUPORTAONE", "DEVBTBC", "EQU4PSA", "EQUNETSAPIENS"
-                txtDevice.Text = IIf(IsTrue(m_Config.Value("Lab")), "LAB:", "") & m_Config.Value("User")
+                txtDevice.Text = IIf(Val(m_Config.Value("Lab")) = 2, "LAB2:", IIf(IsTrue(m_Config.Value("Lab")), "LAB:", "")) & m_Config.Value("User")
                 If cmbMethod.SelectedItem.id = "DEVBTBC" Then
                     txtDevice.Enabled = False
                     txtDevice.Text = ""
@@ -984,7 +988,7 @@ Proceed:
             Dim sId As String = xEvent.Id
             ' This pads the Id to a multiple of 4 for Base64 decoding. A 10-character Id gets
             ' "==".
-            sId = sId & Strings.Left("====", 4 - (Len(sId) Mod 4))
+            sId = sId & Strings.Left("====", (4 - (Len(sId) Mod 4)) Mod 4)
             sId = System.Text.Encoding.UTF8.GetString(System.Convert.FromBase64String(sId))
             ' This keeps the text after "people/". Without it, InStr finds the appended copy and
             ' the result is empty.
@@ -1135,7 +1139,7 @@ Proceed:
                 Dim c As String = Strings.Left(tText, 1)
                 ' Array elements are either objects delimited by braces or quoted strings. For
                 ' strings the opener becomes "###" after the first quote, so the next quote closes
-                ' the element.
+                ' the element; it is a quote again for the next element.
                 Dim d As String = IIf(c = "{", "}", Chr(34))
                 ' At most 500 elements are read, each parsed under name1, name2 and so on.
                 Do While Len(tText) > 0 And iLoop <= 500
@@ -1150,6 +1154,7 @@ Proceed:
                     If l = 0 Then
                         ParseJson(s, sParent & "\" & tName & iLoop, xEvent)
                         s = ""
+                        If d = Chr(34) Then c = Chr(34)
                         If Strings.Left(tText, 1) = "," Then
                             tText = Mid(tText, 2)
                         End If
@@ -1164,11 +1169,12 @@ Proceed:
                 xEvent.Value(sParent & tPostFix) = tName
 
             Else
-                ' A scalar ends at the first comma or closing brace, whichever comes first, and
-                ' its quotes are removed.
+                ' A quoted scalar ends at its closing quote, any other at the first comma or
+                ' closing brace, whichever comes first, and its quotes are removed.
                 l = Math.Min(InStr(sText & ",", ","), InStr(sText & "}", "}"))
+                If Strings.Left(LTrim(sText), 1) = Chr(34) Then l = InStr(InStr(sText, Chr(34)) + 1, sText & Chr(34), Chr(34)) + 1
                 tText = Trim(Replace(Strings.Left(sText, l - 1), """", ""))
-                sText = Mid(sText, InStr(sText & ",", ",") + 1)
+                sText = Mid(sText, InStr(Mid(sText, l) & ",", ",") + l)
                 ' Repeated scalar paths get the suffix 2, 3 and so on.
                 If xEvent.HasValue(sParent & "\" & tName & tPostFix) Then
                     tPostFix = IIf(Val(tPostFix) = 0, "2", Val(tPostFix) + 1 & "")

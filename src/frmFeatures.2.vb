@@ -80,7 +80,7 @@ Partial Friend Class frmFeatures
                             X = "<?xml version='1.0' encoding='UTF-8'?><BroadWorksAnywhereLocation xmlns='http://schema.broadsoft.com/xsi'><description xmlns:xs='http://www.w3.org/2001/XMLSchema-instance'>.</description></BroadWorksAnywhereLocation>"
 
                         Else
-                            X = "<?xml version='1.0' encoding='UTF-8'?><BroadWorksAnywhereLocation xmlns='http://schema.broadsoft.com/xsi'><description xmlns:xs='http://www.w3.org/2001/XMLSchema-instance'>" & r.Cells(5).Value & "</description></BroadWorksAnywhereLocation>"
+                            X = "<?xml version='1.0' encoding='UTF-8'?><BroadWorksAnywhereLocation xmlns='http://schema.broadsoft.com/xsi'><description xmlns:xs='http://www.w3.org/2001/XMLSchema-instance'>" & System.Security.SecurityElement.Escape(r.Cells(5).Value) & "</description></BroadWorksAnywhereLocation>"
 
                         End If
                         XsiRequest("PUT", "services/BroadWorksAnywhere/location/" & r.Cells(0).Value, X, sError)
@@ -219,14 +219,14 @@ Partial Friend Class frmFeatures
                     ' configuration password and the NewPassword event updated.
                     Dim sOldError As String = sError
 
-                    XsiRequest("PUT", "profile/password/portal", "<?xml version='1.0' encoding='UTF-8'?><Portal xmlns='http://schema.broadsoft.com/xsi'>" & "<oldPassword>" & Trim(txtOldPassword.Text) & "</oldPassword>" & "<newPassword>" & Trim(txtNewPassword.Text) & "</newPassword></Portal>", sError)
+                    XsiRequest("PUT", "profile/password/portal", "<?xml version='1.0' encoding='UTF-8'?><Portal xmlns='http://schema.broadsoft.com/xsi'>" & "<oldPassword>" & System.Security.SecurityElement.Escape(Trim(txtOldPassword.Text)) & "</oldPassword>" & "<newPassword>" & System.Security.SecurityElement.Escape(Trim(txtNewPassword.Text)) & "</newPassword></Portal>", sError)
                     If sError = sOldError Then
                         Dim c As UCClient.dbPacket = m_Device.GetProperty("Configuration")
-                        c.Value("Password") = txtNewPassword.Text
+                        c.Value("Password") = Trim(txtNewPassword.Text)
 
                         Dim a As New UCClient.dbPacket
                         a.Value("Event") = "NewPassword"
-                        a.Value("Password") = txtNewPassword.Text
+                        a.Value("Password") = Trim(txtNewPassword.Text)
                         m_Device.RaiseDeviceEvent(a)
 
                     End If

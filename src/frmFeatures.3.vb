@@ -158,7 +158,7 @@ Err_Renamed:
                 m_url = Replace(m_url, "nl.miverio.xsi-actions", "com.broadsoft.xsi-actions")
             End If
 
-            Dim prefix As String = "http://"
+            Dim prefix As String = "https://"
             If InStr(m_url, "//") > 0 Then
                 prefix = Strings.Left(m_url, InStr(m_url, "//") + 1)
                 m_url = Mid(m_url, InStr(m_url, "//") + 2)

@@ -276,7 +276,7 @@ HandleErr:
 
 		If xResp.StatusCode = HttpStatusCode.Found Then
 			xResp.Close()
-			xReq = CType(WebRequest.Create(xResp.Headers("Location")), HttpWebRequest)
+			xReq = CType(WebRequest.Create(New Uri(xReq.RequestUri, xResp.Headers("Location"))), HttpWebRequest)
 			xReq.Method = "GET"
 			xResp = CType(xReq.GetResponse(), HttpWebResponse)
 		End If

@@ -33,6 +33,7 @@ Cont_:
             End If
         End If
         ' Always start on the question panel, even when the form is shown again.
+        Panel1.Visible = True
         Panel1.BringToFront()
         ShowDialog()
     End Sub

@@ -120,7 +120,20 @@ Public Class CallSettingsTests
     End Sub
 
     <Fact>
-    Public Sub ADescriptionTheServerCannotReadComesBackAsItsSummaryAndTheServerGoesOn()
+    Public Sub AnAddressWithoutSchemeIsReachedOverTlsAndTypedAmpersandsAndBracketsReachTheServer()
+        ' An address without a scheme: the first byte that the client sends opens a TLS handshake.
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        l.Start()
+        Dim tFirst As Threading.Tasks.Task(Of Integer) = Threading.Tasks.Task.Run(Function() l.AcceptTcpClient().GetStream().ReadByte())
+        Drive(Sub() Call New Device(Config("127.0.0.1:" & CType(l.LocalEndpoint, Net.IPEndPoint).Port, EquipmentData()), Branding()).Feature("CallSettings", ""),
+              Function(f As Form)
+                  If Not tFirst.IsCompleted Then Return False
+                  f.Close()
+                  Return True
+              End Function)
+        l.Stop()
+        Assert.Equal(&H16, tFirst.Result)
+
         Dim sUrl As String = Nothing
         Dim oServer As XsiServer.Server = StartServer(sUrl)
         Dim oDevice As New Device(Config(sUrl, EquipmentData()), Branding())
@@ -135,14 +148,16 @@ Public Class CallSettingsTests
                   x.grdAnywhere.BeginEdit(False)
                   x.grdAnywhere.CancelEdit()
                   x.grdAnywhere.Rows(0).Cells(5).Value = "R&D"
-                  x.chkDnd.Checked = True
+                  x.txtOldPassword.Text = "Secret1"
+                  x.txtNewPassword.Text = "S<&2"
+                  x.txtNewPassword2.Text = "S<&2"
                   x.OK.PerformClick()
                   Return True
               End Function)
 
         Dim s As dbPacket = UCDatabase.StringToPacket(oServer.UserXml(User))
         oServer.Stop()
-        Assert.StartsWith("The request body is not well-formed XML", sError)
-        Assert.Equal("true", s.Value("Services\DoNotDisturb\active"))
+        Assert.Equal("", sError)
+        Assert.Equal("R&D S<&2", s.SubPacket("Services\BroadWorksAnywhere\locations").SubPackets.First().Value("description") & " " & s.Value("Password"))
     End Sub
 End Class

@@ -120,9 +120,13 @@ Public Class ConfigControlTests
 
     <Fact>
     Public Sub ParseJsonFlattensNestedObjectsAndArrays()
-        Dim p As New dbPacket
-        Call New ConfigControl().ParseJson("{""displayName"":""Ann"",""org"":{""id"":""7"",""name"":""Acme""},""phoneNumbers"":[{""value"":""+311""},{""value"":""+312""}]}", "", p)
-        Assert.Equal("Ann 7 Acme +311 +312", String.Join(" ", {"DisplayName", "org\id", "org\name", "phoneNumbers1\value", "phoneNumbers2\value"}.Select(Function(n) p.Value(n))))
+        Const sJson As String = "{""displayName"":""Ann"",""org"":{""id"":""7"",""name"":""Acme""},""phoneNumbers"":[{""value"":""+311""},{""value"":""+312""}],""emails"":[""a@x"",""b@x""]}"
+        Dim p As New dbPacket, p2 As New dbPacket
+        Call New ConfigControl().ParseJson(sJson, "", p)
+        Call New ConfigControl2().ParseJson(sJson, "", p2)
+        For Each x As dbPacket In {p, p2}
+            Assert.Equal("Ann 7 Acme +311 +312 a@x b@x", String.Join(" ", {"DisplayName", "org\id", "org\name", "phoneNumbers1\value", "phoneNumbers2\value", "emails1", "emails2"}.Select(Function(n) x.Value(n))))
+        Next
     End Sub
 
     <Fact>
@@ -130,19 +134,20 @@ Public Class ConfigControlTests
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Classes\Evtavan", "Mode", "CRM")
         Dim oConfig As dbPacket = Config("http://127.0.0.1:1", "")
         oConfig.Value("User") = "carol@other.net"
+        oConfig.Value("Lab") = "2"
         Dim sShown As String = ""
         Dim d As ConfigDialog = Configure(New ConfigControl2,
             Sub(x)
                 Dim c As ConfigControl2 = x.Control
                 sShown = String.Join(",", c.cmbServer.Items.Cast(Of dbPacket)().Select(Function(i) i.Value("Name") & "=" & i.Value("XSI"))) & "|" &
                     String.Join(",", c.cmbDirectoryMode.Items.Cast(Of dbPacket)().Select(Function(i) i.Id)) & " " & c.cmbDirectoryMode.Text & "|" &
-                    c.linkForgotten.Visible & " " & x.cmbmode.Text & " " & x.cmbmode.Enabled
+                    c.linkForgotten.Visible & " " & x.cmbmode.Text & " " & x.cmbmode.Enabled & " " & c.txtDevice.Text
                 c.cmbServer.SelectedIndex = 1
                 c.cmbDirectoryMode.SelectedIndex = 0
             End Sub, oConfig)
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Classes\Evtavan", "Mode", "")
         Dim v As dbPacket = d.Values
-        Assert.Equal("Main=http://127.0.0.1:8090,Spare=http://localhost:8090|No,Yes Shared directory|True CRM licence False", sShown)
-        Assert.Equal("localhost:8090 http://localhost:8090 No CRM carol@other.net", String.Join(" ", {"Ip", "Xsi", "UseCloudContacts", "LicenseRequired", "User"}.Select(Function(n) v.Value(n))))
+        Assert.Equal("Main=http://127.0.0.1:8090,Spare=http://localhost:8090|No,Yes Shared directory|True CRM licence False LAB2:carol@other.net", sShown)
+        Assert.Equal("localhost:8090 http://localhost:8090 No CRM carol@other.net 2", String.Join(" ", {"Ip", "Xsi", "UseCloudContacts", "LicenseRequired", "User", "Lab"}.Select(Function(n) v.Value(n))))
     End Sub
 End Class

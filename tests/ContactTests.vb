@@ -71,6 +71,7 @@ Public Class ContactTests
         Dim sData As String = EquipmentData()
         Dim oDevice As Device = Nothing
         Dim bOffered As Boolean = False
+        Dim bOfferedAgain As Boolean = False
         Dim sLater As String = Nothing
         Dim sResult As String = ""
         Try
@@ -84,6 +85,24 @@ Public Class ContactTests
                       Return True
                   End Function)
             sLater = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\UC", "Migration", Nothing)
+            ' The same dialog, shown again after a button hid its question, asks again.
+            Dim m As New frmMigrate With {.m_device = oDevice}
+            Dim bLater As Boolean = False
+            Drive(Sub()
+                      m.ShowDialogInvoke()
+                      m.ShowDialogInvoke()
+                  End Sub,
+                  Function(f As Form)
+                      If Not m.Visible Then Return False
+                      If Not bLater Then
+                          bLater = True
+                          m.btnLater.PerformClick()
+                          Return False
+                      End If
+                      bOfferedAgain = m.btnYes.Visible
+                      m.Close()
+                      Return True
+                  End Function)
             ' The host asks for it; the user says yes and closes the result.
             Drive(Sub() oDevice.Feature("Migration", ""),
                   Function(f As Form)
@@ -103,6 +122,7 @@ Public Class ContactTests
             Assert.Equal("<Contacts><Contact><Notes>No name</Notes></Contact></Contacts>", sKept)
         End Try
         Assert.True(bOffered)
+        Assert.True(bOfferedAgain)
         Assert.Equal("", sLater)
         Assert.Equal("Contacts migrated: 2 3/3", sResult)
         Assert.Equal("1", My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\UC", "Migration", ""))
