@@ -56,7 +56,7 @@ ErrorHandler:
 Proceed:
         ' Ids are upper case because SetValues adds them with UCase, and the Case lists below
         ' compare against that form.
-        Dim v As String = cmbMethod.SelectedItem.Id
+        Dim sMethod As String = cmbMethod.SelectedItem.Id
 
         m_Config.Value("Password", True) = EncodeText(Trim(txtPassword.Text))
         If m_Device.m_Branding2.GetText("Licensing", "SERVICECHECK") = "SERVICECHECK" Then
@@ -69,7 +69,7 @@ Proceed:
 
         ' An id not listed here, such as EQUBROADSOFT2T, takes Case Else. Only Device is written,
         ' and User keeps its stored value.
-        Select Case v
+        Select Case sMethod
             Case "EQUBROADSOFT", "EQUBROADSOFT2", "EQUBROADSOFT3"
                 If IsTrue(m_Device.m_Branding2.GetText("WEBEXLOGIN", "")) Then
                     ' User is stored as "tag/name". SetValues splits it at the first "/" back into
@@ -191,8 +191,8 @@ Proceed:
             End If
         End If
 
-        m_Config.Value("Method") = v
-        m_Config.Value("Equipment") = v
+        m_Config.Value("Method") = sMethod
+        m_Config.Value("Equipment") = sMethod
 
         If locArea.SelectedItem IsNot Nothing Then
             m_Config.Value("LocationAreaId", True) = locArea.SelectedItem.Id
@@ -282,96 +282,96 @@ Proceed:
         linkForgotten.Visible = (Len(linkForgotten.Tag) > 0)
         linkForgotten.Left = pnlBasic.Right - linkForgotten.Width
 
-        Dim v As String = m_Config.Value("Equipment", "")
-        If Len(v) = 0 Then
+        Dim sEquipment As String = m_Config.Value("Equipment", "")
+        If Len(sEquipment) = 0 Then
             ' This is the default method list when the config names no equipment.
-            v = "EQUBROADSOFT,EQUBROADSOFT2,EQUBROADSOFT2T,EQUBROADSOFT3,DEVBTBC"
+            sEquipment = "EQUBROADSOFT,EQUBROADSOFT2,EQUBROADSOFT2T,EQUBROADSOFT3,DEVBTBC"
         End If
 
-        Dim sOperator As String
-        Dim e As dbPacket
-        Dim x As dbPacket
+        Dim sText As String
+        Dim pMethod As dbPacket
+        Dim pItem As dbPacket
 
-        Dim lItm As String() = v.Split(",")
+        Dim lItm As String() = sEquipment.Split(",")
         For Each sItem As String In lItm
             Select Case UCase(sItem)
                 Case "EQUBROADSOFT"
-                    sOperator = "OCI protocol"
+                    sText = "OCI protocol"
                     ' OCI and UC One are left out when Operator is set.
                     If IsTrue(m_Config.Value("Operator")) Then
                         Continue For
                     End If
                 Case "EQUBROADSOFT2"
-                    sOperator = "CTI protocol"
+                    sText = "CTI protocol"
                 Case "EQUBROADSOFT2T"
-                    sOperator = "CTI-TLS protocol"
+                    sText = "CTI-TLS protocol"
                 Case "EQUBROADSOFT3"
-                    sOperator = "HTTP(S) protocol"
+                    sText = "HTTP(S) protocol"
                     ' The stored User is split at the first "/". "ab/Jane" gives Tag "ab" and Text
                     ' "Jane". Without a "/", the whole value goes to Tag and Text is empty.
                     If IsTrue(m_Device.m_Branding2.GetText("WEBEXLOGIN", "")) Then
-                        Dim token As String = m_Config.Value("User", "")
-                        lOAuth.Tag = Strings.Left(token, InStr(token & "/", "/") - 1)
-                        lOAuth.Text = Mid(token, InStr(token & "/", "/") + 1)
+                        Dim sUser As String = m_Config.Value("User", "")
+                        lOAuth.Tag = Strings.Left(sUser, InStr(sUser & "/", "/") - 1)
+                        lOAuth.Text = Mid(sUser, InStr(sUser & "/", "/") + 1)
                     End If
                 Case "EQUGENBAND"
-                    sOperator = "uaCSTA protocol"
+                    sText = "uaCSTA protocol"
                     ' Any method that sets sMode to AUTO fixes the directory mode below and hides
                     ' its combo.
                     sMode = "AUTO"
                 Case "EQUNUVIA"
-                    sOperator = "SPiDR API"
+                    sText = "SPiDR API"
                     sMode = "AUTO"
                 Case "EQUMETASWITCH"
-                    sOperator = "EAS"
+                    sText = "EAS"
                     sMode = "AUTO"
                 Case "EQUNETSAPIENS"
-                    sOperator = "SNAPsolution"
+                    sText = "SNAPsolution"
                     sMode = "AUTO"
                 Case "EQU4PSA"
-                    sOperator = "VoipNow"
+                    sText = "VoipNow"
                     lOAuth.Text = m_Config.Value("User", QT("(None)", False, "", ""))
                 Case "EQUPORTAONE"
-                    sOperator = "JSON-RPC"
+                    sText = "JSON-RPC"
                     sMode = "AUTO"
                 Case "EQUUNIVERSE"
-                    sOperator = "Universe"
+                    sText = "Universe"
                     sMode = "AUTO"
                 Case "EQUTELENCY"
-                    sOperator = "REST API"
+                    sText = "REST API"
                     sMode = "AUTO"
                 Case "EQUFUSION"
-                    sOperator = "Swagger API"
+                    sText = "Swagger API"
                     sMode = "AUTO"
                 Case "EQUAXEOS"
-                    sOperator = "PBX API"
+                    sText = "PBX API"
                     sMode = "AUTO"
                 Case "EQUSYNERGY"
-                    sOperator = "Websocket API"
+                    sText = "Websocket API"
                     sMode = "AUTO"
                 Case "DEVBTBC"
-                    sOperator = "UC One"
-                    sOperator = m_Device.m_Branding2.GetText("UcOneName", sOperator)
+                    sText = "UC One"
+                    sText = m_Device.m_Branding2.GetText("UcOneName", sText)
                     If IsTrue(m_Config.Value("Operator")) Then
                         Continue For
                     End If
                 Case "EQUTELEPO"
-                    sOperator = "Web API"
+                    sText = "Web API"
                     sMode = "AUTO"
                 Case "EQUX2COM"
-                    sOperator = "Web API"
+                    sText = "Web API"
                     sMode = "AUTO"
                 ' Unknown ids add no item.
                 Case Else
                     Continue For
             End Select
             ' ApiName in branding replaces the label of every method.
-            sOperator = m_Device.m_Branding2.GetText("ApiName", sOperator)
-            e = New dbPacket
-            e.ToStringName = "Name"
-            e.Value("Id") = UCase(sItem)
-            e.Value("Name") = QT(sOperator, False, "", "")
-            cmbMethod.Items.Add(e)
+            sText = m_Device.m_Branding2.GetText("ApiName", sText)
+            pMethod = New dbPacket
+            pMethod.ToStringName = "Name"
+            pMethod.Value("Id") = UCase(sItem)
+            pMethod.Value("Name") = QT(sText, False, "", "")
+            cmbMethod.Items.Add(pMethod)
         Next
 
         If cmbMethod.Items.Count = 0 Then
@@ -383,11 +383,11 @@ Proceed:
             SetComboId(cmbMethod, UCase(m_Config.Value("Method", m_Config.Value("Equipment"))))
             If cmbMethod.SelectedIndex = -1 Then
                 If Len(m_Config.Value("Method")) > 0 Then
-                    e = New dbPacket
-                    e.ToStringName = "Name"
-                    e.Value("Id") = UCase(m_Config.Value("Method"))
-                    e.Value("Name") = m_Config.Value("Method")
-                    cmbMethod.Items.Add(e)
+                    pMethod = New dbPacket
+                    pMethod.ToStringName = "Name"
+                    pMethod.Value("Id") = UCase(m_Config.Value("Method"))
+                    pMethod.Value("Name") = m_Config.Value("Method")
+                    cmbMethod.Items.Add(pMethod)
                     cmbMethod.SelectedIndex = cmbMethod.Items.Count - 1
                 Else
                     cmbMethod.SelectedIndex = 0
@@ -404,21 +404,21 @@ Proceed:
         cmbServer.Items.Clear()
         ' Math.Min drops any unpaired trailing EWS or XSI entries.
         For i As Integer = 1 To Math.Min(ews.Length, xsi.Length)
-            x = New dbPacket
-            x.ToStringName = "Name"
+            pItem = New dbPacket
+            pItem.ToStringName = "Name"
             ' An entry "Label=host" gives a translated label with host as Id and EWS. A plain
             ' entry is used for all three. "Main=h1" gives Name "Main" and Id "h1".
             If InStr(ews(i - 1), "=") > 0 Then
-                x.Value("Id") = Mid(ews(i - 1), InStr(ews(i - 1) & "=", "=") + 1)
-                x.Value("EWS") = x.Value("Id")
-                x.Value("Name") = QT(Strings.Left(ews(i - 1), InStr(ews(i - 1) & "=", "=") - 1), False, "", "")
+                pItem.Value("Id") = Mid(ews(i - 1), InStr(ews(i - 1) & "=", "=") + 1)
+                pItem.Value("EWS") = pItem.Value("Id")
+                pItem.Value("Name") = QT(Strings.Left(ews(i - 1), InStr(ews(i - 1) & "=", "=") - 1), False, "", "")
             Else
-                x.Value("Id") = ews(i - 1)
-                x.Value("EWS") = ews(i - 1)
-                x.Value("Name") = ews(i - 1)
+                pItem.Value("Id") = ews(i - 1)
+                pItem.Value("EWS") = ews(i - 1)
+                pItem.Value("Name") = ews(i - 1)
             End If
-            x.Value("XSI") = xsi(i - 1)
-            cmbServer.Items.Add(x)
+            pItem.Value("XSI") = xsi(i - 1)
+            cmbServer.Items.Add(pItem)
         Next
         SetComboId(cmbServer, m_Config.Value("IP", ""))
         If cmbServer.SelectedIndex = -1 Then
@@ -437,14 +437,14 @@ Proceed:
 
             sMode = m_Config.Value("UseCloudContacts", "No")
             cmbDirectoryMode.Items.Clear()
-            x = New dbPacket("Mode", "Id=No")
-            x.Value("Name") = sPD
-            x.ToStringName = "Name"
-            cmbDirectoryMode.Items.Add(x)
-            x = New dbPacket("Mode", "Id=Yes")
-            x.Value("Name") = sSD
-            x.ToStringName = "Name"
-            cmbDirectoryMode.Items.Add(x)
+            pItem = New dbPacket("Mode", "Id=No")
+            pItem.Value("Name") = sPD
+            pItem.ToStringName = "Name"
+            cmbDirectoryMode.Items.Add(pItem)
+            pItem = New dbPacket("Mode", "Id=Yes")
+            pItem.Value("Name") = sSD
+            pItem.ToStringName = "Name"
+            cmbDirectoryMode.Items.Add(pItem)
             cmbDirectoryMode.Visible = False
             lDirectoryMode.Visible = False
             SetComboId(cmbDirectoryMode, sMode)
@@ -456,18 +456,18 @@ Proceed:
 
         Else
             cmbDirectoryMode.Items.Clear()
-            x = New dbPacket("Mode", "Id=Group")
-            x.Value("Name") = QT("Group", False, "", "")
-            x.ToStringName = "Name"
-            cmbDirectoryMode.Items.Add(x)
-            x = New dbPacket("Mode", "Id=Enterprise")
-            x.Value("Name") = QT("Enterprise", False, "", "")
-            x.ToStringName = "Name"
-            cmbDirectoryMode.Items.Add(x)
-            x = New dbPacket("Mode", "Id=Auto")
-            x.Value("Name") = QT("Auto detect", False, "", "")
-            x.ToStringName = "Name"
-            cmbDirectoryMode.Items.Add(x)
+            pItem = New dbPacket("Mode", "Id=Group")
+            pItem.Value("Name") = QT("Group", False, "", "")
+            pItem.ToStringName = "Name"
+            cmbDirectoryMode.Items.Add(pItem)
+            pItem = New dbPacket("Mode", "Id=Enterprise")
+            pItem.Value("Name") = QT("Enterprise", False, "", "")
+            pItem.ToStringName = "Name"
+            cmbDirectoryMode.Items.Add(pItem)
+            pItem = New dbPacket("Mode", "Id=Auto")
+            pItem.Value("Name") = QT("Auto detect", False, "", "")
+            pItem.ToStringName = "Name"
+            cmbDirectoryMode.Items.Add(pItem)
             ' The switches are tested in order, so when several are given the later test wins:
             ' Auto over Enterprise over Group.
             If InStr(Command, "-DirMode=Group", CompareMethod.Text) <> 0 Then
@@ -488,10 +488,10 @@ Proceed:
                 lDirectoryMode.Visible = False
                 SetComboId(cmbDirectoryMode, sMode)
                 If cmbDirectoryMode.SelectedIndex = -1 Then
-                    x = New dbPacket("Mode", "Id=" & sMode)
-                    x.Value("Name") = sMode
-                    x.ToStringName = "Name"
-                    cmbDirectoryMode.Items.Add(x)
+                    pItem = New dbPacket("Mode", "Id=" & sMode)
+                    pItem.Value("Name") = sMode
+                    pItem.ToStringName = "Name"
+                    cmbDirectoryMode.Items.Add(pItem)
                     SetComboId(cmbDirectoryMode, sMode)
                 End If
                 chkSoftphone.Top = cmbDirectoryMode.Top + 1

@@ -7,7 +7,7 @@ Public Class frmCloudContact
 
     Friend m_Translate As UCClient.Translation = Nothing
 
-    Private Sub frmContact_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmCloudContact_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         ' Any failing step is reported through DealError and execution resumes at the next
         ' statement, so the form still opens with whatever fields loaded before the error.
         On Error GoTo EH

@@ -377,7 +377,7 @@ sE:
 
     End Sub
 
-    Private Sub TextBox2_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtPaTo.TextChanged
+    Private Sub txtPaTo_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtPaTo.TextChanged
 
     End Sub
 
@@ -385,7 +385,7 @@ sE:
 
     End Sub
 
-    Private Sub CheckBox3_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chkPaEnabled.CheckedChanged
+    Private Sub chkPaEnabled_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chkPaEnabled.CheckedChanged
 
     End Sub
 
@@ -393,7 +393,7 @@ sE:
 
     End Sub
 
-    Private Sub CheckBox4_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chkPaRingSplash.CheckedChanged
+    Private Sub chkPaRingSplash_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chkPaRingSplash.CheckedChanged
 
     End Sub
 

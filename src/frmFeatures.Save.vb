@@ -92,20 +92,20 @@ Partial Friend Class frmFeatures
                 Tabs.SelectedIndex = 3
                 Application.DoEvents()
 
-                Dim xDevice As New UCClient.dbPacket
-                Dim xVersion As String = ""
+                Dim xConfiguration As New UCClient.dbPacket
+                Dim xCallCenterId As String = ""
                 Dim xLine As String = ""
-                xDevice.Value("Enabled") = chkAuto.Checked
-                xDevice.Value("Show") = chkAutoShow.Checked
-                xDevice.Value("Match") = IIf(radOutgoingMatch2.Checked, "Nearest", "Exact")
+                xConfiguration.Value("Enabled") = chkAuto.Checked
+                xConfiguration.Value("Show") = chkAutoShow.Checked
+                xConfiguration.Value("Match") = IIf(radOutgoingMatch2.Checked, "Nearest", "Exact")
 
                 Dim xOutgoingAs As New UCClient.dbPacket
                 ' The loop starts at row 1, so row 0 is never considered. If several rows are
-                ' checked, the last one wins. If none is checked, xVersion stays empty and
+                ' checked, the last one wins. If none is checked, xCallCenterId stays empty and
                 ' outgoing calls as call center are turned off.
                 For i As Integer = 1 To grdOutgoing.RowCount - 1
                     If IsTrue(grdOutgoing.Rows(i).Cells(0).Value) Then
-                        xVersion = grdOutgoing.Rows(i).Cells(4).Value
+                        xCallCenterId = grdOutgoing.Rows(i).Cells(4).Value
                         xLine = grdOutgoing.Rows(i).Cells(2).Value
                         xOutgoingAs = grdOutgoing.Rows(i).Tag
 
@@ -116,22 +116,22 @@ Partial Friend Class frmFeatures
                 ' In manual mode the chosen identity is sent to the server. In automatic mode the
                 ' line is only stored locally as NoMatchId.
                 If chkAuto.Checked = False Then
-                    If Len(xVersion) > 0 Then
+                    If Len(xCallCenterId) > 0 Then
                         ' The ampersand in the line name is escaped so that a name like "Sales &
                         ' Support" keeps the XML well-formed.
-                        XsiRequest("PUT", "services/CallCenter", "<?xml version=""1.0"" encoding=""UTF-8""?><CallCenter xmlns=""http://schema.broadsoft.com/xsi""><makeOutgoingCallsAsCallCenter>true</makeOutgoingCallsAsCallCenter><outgoingCallDNIS><serviceUserId>" & xVersion & "</serviceUserId><name>" & Replace(xLine, "&", "&amp;") & "</name></outgoingCallDNIS></CallCenter>", sError)
+                        XsiRequest("PUT", "services/CallCenter", "<?xml version=""1.0"" encoding=""UTF-8""?><CallCenter xmlns=""http://schema.broadsoft.com/xsi""><makeOutgoingCallsAsCallCenter>true</makeOutgoingCallsAsCallCenter><outgoingCallDNIS><serviceUserId>" & xCallCenterId & "</serviceUserId><name>" & Replace(xLine, "&", "&amp;") & "</name></outgoingCallDNIS></CallCenter>", sError)
                     Else
                         XsiRequest("PUT", "services/CallCenter", "<?xml version=""1.0"" encoding=""UTF-8""?><CallCenter xmlns=""http://schema.broadsoft.com/xsi""><makeOutgoingCallsAsCallCenter>false</makeOutgoingCallsAsCallCenter></CallCenter>", sError)
                     End If
                     m_Device.SetProperty("OutgoingAs", xOutgoingAs)
 
                 Else
-                    xDevice.Value("NoMatchId") = xLine
+                    xConfiguration.Value("NoMatchId") = xLine
 
                 End If
 
                 ' The outgoing-identity settings are saved to the registry in both modes.
-                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\UC", "OutgoingAs", xDevice.OuterXml)
+                My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\UC", "OutgoingAs", xConfiguration.OuterXml)
 
                 ' Other listeners are told that the outgoing identity changed, and a location
                 ' check is requested.
