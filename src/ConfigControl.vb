@@ -225,7 +225,6 @@ errHandler:
         Dim Equipment As String = Method
 
         With m_Config
-            m_Config = m_Config
             m_Config.Value("IP", True) = Trim(txtServer.Text)
             m_Config.Remove("XSI")
             m_Config.Value("Password", True) = Common.EncodeText(Trim(txtPassword.Text))
@@ -518,7 +517,7 @@ errHandler:
 
             bIgnoreChange = False
 
-            Dim items As New dbPacket
+            Dim items As dbPacket
             cmbDirectoryMode.Items.Clear()
             items = New dbPacket("Mode", "Id=Group")
             items.Value("Name") = QT("Group", False, "", "")
@@ -1387,7 +1386,6 @@ errHandler:
                 xEvent.Value(sParent & "\" & sName & sText3) = sText2
 
             End If
-            t1 = t1
         Loop
 
         Exit Sub

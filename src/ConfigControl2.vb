@@ -1181,7 +1181,6 @@ Proceed:
                 End If
                 xEvent.Value(sParent & "\" & tName & tPostFix) = tText
             End If
-            l = l
         Loop
     End Sub
 

@@ -140,7 +140,6 @@ Err_Renamed:
 
         Dim oConfiguration As UCClient.dbPacket = CType(m_Device.GetProperty("Configuration"), UCClient.dbPacket)
         Dim user As String = CStr(oConfiguration.Value("User"))
-        Dim creds As String = user
         m_services = CType(m_Device.GetProperty("Services"), UCClient.dbPacket)
         m_services = Nothing
 
@@ -148,11 +147,11 @@ Err_Renamed:
             m_url = CStr(oConfiguration.Value("Xsi", oConfiguration.Value("Ip")))
             ' The vmlab test must come first: any user name that matches it also contains the
             ' shorter lab string and would otherwise take the second branch.
-            If InStr(creds, "vmlab.velteren.example") > 0 Then
+            If InStr(user, "vmlab.velteren.example") > 0 Then
                 m_url = Replace(m_url, "xsi.", "xsi1.vmlab.", 1, -1, vbTextCompare)
                 m_url = Replace(m_url, "xsp.", "xsi1.vmlab.", 1, -1, vbTextCompare)
                 m_url = Replace(m_url, "nl.miverio.xsi-actions", "com.broadsoft.xsi-actions")
-            ElseIf InStr(creds, "lab.velteren.example") > 0 Then
+            ElseIf InStr(user, "lab.velteren.example") > 0 Then
                 m_url = Replace(m_url, "xsp.", "prov.lab.", 1, -1, vbTextCompare)
                 m_url = Replace(m_url, "xsi.", "prov.lab.", 1, -1, vbTextCompare)
                 m_url = Replace(m_url, "nl.miverio.xsi-actions", "com.broadsoft.xsi-actions")
@@ -177,7 +176,7 @@ Err_Renamed:
 
             ' Only the part of the user name before the first "/" goes into the path: "u1/line2"
             ' gives "u1". A name with no "/" is used whole.
-            m_url = prefix & m_url & "/v2.0/user/" & Strings.Left(creds, InStr(creds & "/", "/") - 1) & "/"
+            m_url = prefix & m_url & "/v2.0/user/" & Strings.Left(user, InStr(user & "/", "/") - 1) & "/"
 
             ' This runs on the finished URL, so the match can come from the user part as well as
             ' the host.
