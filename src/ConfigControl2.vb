@@ -1140,12 +1140,12 @@ Proceed:
                 ' Array elements are either objects delimited by braces or quoted strings. For
                 ' strings the opener becomes "###" after the first quote, so the next quote closes
                 ' the element; it is a quote again for the next element.
-                Dim d As String = IIf(c = "{", "}", Chr(34))
+                Dim d As String = IIf(c = "{", "}", ControlChars.Quote)
                 ' At most 500 elements are read, each parsed under name1, name2 and so on.
                 Do While Len(tText) > 0 And iLoop <= 500
                     If Strings.Left(tText, 1) = c Then
                         l = l + 1
-                        If c = Chr(34) Then c = "###"
+                        If c = ControlChars.Quote Then c = "###"
                     ElseIf Strings.Left(tText, 1) = d Then
                         l = l - 1
                     End If
@@ -1154,7 +1154,7 @@ Proceed:
                     If l = 0 Then
                         ParseJson(s, sParent & "\" & tName & iLoop, xEvent)
                         s = ""
-                        If d = Chr(34) Then c = Chr(34)
+                        If d = ControlChars.Quote Then c = ControlChars.Quote
                         If Strings.Left(tText, 1) = "," Then
                             tText = Mid(tText, 2)
                         End If
@@ -1172,7 +1172,7 @@ Proceed:
                 ' A quoted scalar ends at its closing quote, any other at the first comma or
                 ' closing brace, whichever comes first, and its quotes are removed.
                 l = Math.Min(InStr(sText & ",", ","), InStr(sText & "}", "}"))
-                If Strings.Left(LTrim(sText), 1) = Chr(34) Then l = InStr(InStr(sText, Chr(34)) + 1, sText & Chr(34), Chr(34)) + 1
+                If Strings.Left(LTrim(sText), 1) = ControlChars.Quote Then l = InStr(InStr(sText, ControlChars.Quote) + 1, sText & ControlChars.Quote, ControlChars.Quote) + 1
                 tText = Trim(Replace(Strings.Left(sText, l - 1), """", ""))
                 sText = Mid(sText, InStr(Mid(sText, l) & ",", ",") + l)
                 ' Repeated scalar paths get the suffix 2, 3 and so on.

@@ -101,7 +101,7 @@ Partial Friend Class frmFeatures
 
         ' For status 400 and above, the server's "summary" is appended to sErr. Earlier text is
         ' kept and joined with CRLF, so one sErr can collect errors over several calls.
-        If xResponse.StatusCode >= 400 Then sErr = sErr & IIf(Len(sErr) > 0, vbCrLf, "") & xResponseDataXml.Value("summary")
+        If xResponse.StatusCode >= HttpStatusCode.BadRequest Then sErr = sErr & IIf(Len(sErr) > 0, vbCrLf, "") & xResponseDataXml.Value("summary")
         Return xResponseDataXml
 
 ' Any error is logged and execution resumes at the statement after the one that failed.

@@ -47,7 +47,7 @@ Err_:
 Cont_:
         ' The registry value "Migration" records the choice: "-1" declined, "1" finished, "" ask
         ' again later.
-        Panel1.Visible = 0
+        Panel1.Visible = False
         If (sender Is btnNo) Then
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\UC", "Migration", "-1")
             Me.Close()

@@ -11,7 +11,7 @@ Err_:
         Resume Next
 Cont_:
         ' Cookies from the sign-in page are not persisted beyond this session.
-        SuppressCookies(1)
+        SuppressCookies(True)
         WebBrowser1.Navigate(Url, False)
     End Sub
 
@@ -41,13 +41,13 @@ Err_:
 Cont_:
         ' Ends the browser session and then restores normal cookie persistence.
         EndSession()
-        SuppressCookies(0)
+        SuppressCookies(False)
     End Sub
 
     Public Declare Auto Function InternetSetOption Lib "wininet.dll" _
         (ByVal hInternet As IntPtr, ByVal dwOption As Integer, _
          ByVal lpBuffer As IntPtr, ByVal dwBufferLength As Integer) As Boolean
-    Public Const INTERNET_SUPRESS_COOKIE_PERSIST As Integer = 3
+    Public Const INTERNET_SUPPRESS_COOKIE_PERSIST As Integer = 3
     Public Const INTERNET_SUPPRESS_COOKIE_PERSIST_RESET As Integer = 4
     Public Const INTERNET_OPTION_SUPPRESS_BEHAVIOR As Integer = 81
     Public Const INTERNET_OPTION_END_BROWSER_SESSION As Integer = 42
@@ -60,7 +60,7 @@ Cont_:
         Dim bufferPtr As IntPtr = IntPtr.Zero
         Try
             'needs to be converted to a pointer before passing to unmanaged code 
-            Dim cookieBehavior As Integer = INTERNET_SUPRESS_COOKIE_PERSIST
+            Dim cookieBehavior As Integer = INTERNET_SUPPRESS_COOKIE_PERSIST
             If Not suppress Then cookieBehavior = INTERNET_SUPPRESS_COOKIE_PERSIST_RESET
 
             Dim bufferLength As Integer = Marshal.SizeOf(GetType(Integer))
