@@ -4,9 +4,6 @@ Imports System.Net
 Partial Friend Class frmFeatures
 	Inherits System.Windows.Forms.Form
 
-#Region "Windows Form Designer generated code "
-#End Region
-
 	''' <summary>
 	''' Fills the tab for one server response, chosen by sType. Unknown types are ignored.
 	''' </summary>
